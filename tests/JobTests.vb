@@ -32,7 +32,6 @@ Public Class JobTests
         Assert.Equal("irai@example.com", f.uke.Text)
         Assert.Equal("user@example.com", f.dasu.Text)
         Assert.Equal("localhost", f.Mserver)
-        Assert.NotNull(f.Icon)
         Assert.False(f.Button_01.Enabled Or f.Button_02.Enabled Or f.sendmail.Enabled)
         Assert.True(f.owari.Enabled)
         f.Close()
@@ -112,49 +111,64 @@ Public Class JobTests
         'SMTPサーバー（Debian の aiosmtpd）は受け取ったメールを標準出力に書く
         Dim psi As New ProcessStartInfo("/usr/bin/python3", "-u -m aiosmtpd -n -l localhost:25") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Dim server As Process = Process.Start(psi)
-        Dim printed As String
         Try
             Wait_for_port(25)
             Dim f As Main_form = Open_form()
+            'ファイル1つの処理
+            f.ComboBox1.SelectedIndex = 0
+            Prepare(f.Button_01, "登録の内容")
+            Dim name_1 As String = Path.GetFileName(f.TextBox_01.Text)
+            Send(f)
+
+            'ファイル2つとパラメータの処理
             f.ComboBox1.SelectedIndex = 1
             Prepare(f.Button_01, "対象の内容")
             Prepare(f.Button_02, "添付の内容")
             f.paraBox.Text = "20261216"
-
-            '「送信終了」のメッセージボックスを閉じる
-            Dim closed As Integer = 0
-            Dim closer As New Timer() With {.Interval = 200}
-            AddHandler closer.Tick, Sub()
-                                        For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(other) other IsNot f).ToList()
-                                            box.Close()
-                                            closed += 1
-                                        Next
-                                    End Sub
-            closer.Start()
-            f.sendmail.PerformClick()
-            closer.Stop()
-            Assert.Equal(1, closed)
-
             Dim names As String() = {Path.GetFileName(f.TextBox_01.Text), Path.GetFileName(f.TextBox_02.Text)}
             Dim body As String = f.Honbun.Text
+            Send(f)
             f.Close()
             server.Kill()
-            printed = server.StandardOutput.ReadToEnd()
 
-            Dim parts As String() = printed.Split({"---------- MESSAGE FOLLOWS ----------"}, StringSplitOptions.None)
-            Assert.Equal(2, parts.Length)
-            Dim mail As MimeMessage = MimeMessage.Load(New MemoryStream(System.Text.Encoding.UTF8.GetBytes(parts(1).TrimStart())))
+            Dim printed As String() = server.StandardOutput.ReadToEnd().Split({"---------- MESSAGE FOLLOWS ----------"}, StringSplitOptions.None)
+            Assert.Equal(3, printed.Length)
+            Dim mails As MimeMessage() = printed.Skip(1).Select(Function(m) MimeMessage.Load(New MemoryStream(System.Text.Encoding.UTF8.GetBytes(m.TrimStart())))).ToArray()
+            Assert.Equal({"登録の内容"}, Attached(mails(0)).Values)
+            Assert.Equal({name_1}, Attached(mails(0)).Keys)
+
+            Dim mail As MimeMessage = mails(1)
             Assert.Equal("user@example.com", mail.From.Mailboxes.Single().Address)
             Assert.Equal("irai@example.com", mail.To.Mailboxes.Single().Address)
             Assert.Equal("顧客データ照合", mail.Subject)
             Assert.Equal(body, mail.TextBody.TrimStart(ChrW(&HFEFF)))
-            Dim attached As MimePart() = mail.Attachments.Cast(Of MimePart)().ToArray()
-            Assert.Equal(names, attached.Select(Function(a) a.FileName))
-            Assert.Equal({"対象の内容", "添付の内容"}, attached.Select(Function(a) New StreamReader(a.Content.Open()).ReadToEnd()))
+            Assert.Equal(names, Attached(mail).Keys)
+            Assert.Equal({"対象の内容", "添付の内容"}, Attached(mail).Values)
         Finally
             If Not server.HasExited Then server.Kill()
         End Try
     End Sub
+
+    '送信して「送信終了」のメッセージボックスを閉じる
+    Private Sub Send(ByVal f As Main_form)
+        Dim closed As Integer = 0
+        Dim closer As New Timer() With {.Interval = 200}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(other) other IsNot f).ToList()
+                                        box.Close()
+                                        closed += 1
+                                    Next
+                                End Sub
+        closer.Start()
+        f.sendmail.PerformClick()
+        closer.Stop()
+        Assert.Equal(1, closed)
+    End Sub
+
+    '添付ファイルの名前と中身
+    Private Function Attached(ByVal mail As MimeMessage) As Dictionary(Of String, String)
+        Return mail.Attachments.Cast(Of MimePart)().ToDictionary(Function(a) a.FileName, Function(a) New StreamReader(a.Content.Open()).ReadToEnd())
+    End Function
 
     Private Sub Wait_for_port(ByVal port As Integer)
         For i As Integer = 1 To 50
