@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 Imports MimeKit
 Imports Xunit
 
-' 各処理（../shared/JOBS.md の 1～7）をフォームのコントロール経由で確認する
+' 各処理（1～7）をフォームのコントロール経由で確認する
 Public Class JobTests
     Private Function Open_form() As Main_form
         Dim f As New Main_form()
@@ -31,7 +31,7 @@ Public Class JobTests
         Assert.Equal({"【001】顧客データ登録", "【002】顧客データ照合"}, f.ComboBox1.Items.Cast(Of String)())
         Assert.Equal("irai@example.com", f.uke.Text)
         Assert.Equal("user@example.com", f.dasu.Text)
-        Assert.Equal("localhost", f.Mserver)
+        Assert.Equal({"localhost", "", ""}, {f.Mserver, f.Sender_ac, f.Sender_pass})
         Assert.False(f.Button_01.Enabled Or f.Button_02.Enabled Or f.sendmail.Enabled)
         Assert.True(f.owari.Enabled)
         f.Close()
