@@ -49,8 +49,12 @@ Public Class Main_form
             End With
         End If
 
-        client.Send(message) 'サーバーにメール送信
-        message.Dispose() 'すべてのリソースを解放する
+        Try
+            client.Send(message) 'サーバーにメール送信
+        Finally
+            message.Dispose() 'すべてのリソースを解放する
+            client.Dispose()
+        End Try
         MessageBox.Show("送信終了")
 
     End Sub
