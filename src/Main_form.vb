@@ -27,9 +27,7 @@ Public Class Main_form
             client.Timeout = 100000
         End If
 
-        Dim body As String = Nakami
-
-        Dim message As MailMessage = New System.Net.Mail.MailMessage(dasu.Text, uke.Text, ken.Text, body)
+        Dim message As MailMessage = New System.Net.Mail.MailMessage(dasu.Text, uke.Text, ken.Text, Nakami)
         message.Attachments.Add(New System.Net.Mail.Attachment(TextBox_01.Text))
         message.BodyEncoding = System.Text.Encoding.Default '文字コードの設定
         message.Headers.Item("Content-Transfer-Encoding") = "7bit"
