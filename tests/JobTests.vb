@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 Imports MimeKit
 Imports Xunit
 
-' 各処理（1～7）をフォームのコントロール経由で確認する
+' 各処理をフォームのコントロール経由で確認する
 Public Class JobTests
     Private Function Open_form() As Main_form
         Dim f As New Main_form()
@@ -18,7 +18,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job1_start_and_load_lists()
+    Public Sub Start_and_load_lists()
         '起動（My.Application → Main_form）してすぐ落ちないこと
         Dim psi As New ProcessStartInfo("mono", "hsystem.exe") With {.UseShellExecute = False, .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory}
         Using program As Process = Process.Start(psi)
@@ -38,7 +38,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2_choose_a_job()
+    Public Sub Choose_a_job()
         Dim f As Main_form = Open_form()
         f.ComboBox1.SelectedIndex = 0
         Prepare(f.Button_01, "a")
@@ -62,7 +62,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3_target_file_from_clipboard()
+    Public Sub Target_file_from_clipboard()
         Dim f As Main_form = Open_form()
         f.ComboBox1.SelectedIndex = 0
         Prepare(f.Button_01, "対象の行1" & vbLf & "行2")
@@ -77,7 +77,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job4_second_file_from_clipboard()
+    Public Sub Second_file_from_clipboard()
         Dim f As Main_form = Open_form()
         f.ComboBox1.SelectedIndex = 1
         Prepare(f.Button_02, "添付の内容")
@@ -86,7 +86,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5_check_inputs_and_build_body()
+    Public Sub Check_inputs_and_build_body()
         Dim f As Main_form = Open_form()
         f.ComboBox1.SelectedIndex = 1
         Prepare(f.Button_01, "a")
@@ -107,7 +107,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job6_send_the_request()
+    Public Sub Send_the_request()
         'SMTPサーバー（Debian の aiosmtpd）は受け取ったメールを標準出力に書く
         Dim psi As New ProcessStartInfo("/usr/bin/python3", "-u -m aiosmtpd -n -l localhost:25") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Dim server As Process = Process.Start(psi)
@@ -183,7 +183,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7_quit()
+    Public Sub Quit()
         Dim f As Main_form = Open_form()
         f.owari.PerformClick()
         Assert.True(f.IsDisposed)
